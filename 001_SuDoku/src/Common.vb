@@ -3,6 +3,10 @@ Imports System.Security.Cryptography
 Module Common
     Public Const g_MaxGridSize As Integer = 25
     ''' <summary>
+    ''' Symbol index 0, the blank row's symbol: a cell holding it has no number.
+    ''' </summary>
+    Public Const BLANK As Integer = 0
+    ''' <summary>
     ''' Created on first use by GetRandomNumber and reused for every later call.
     ''' </summary>
     Dim m_Rnd As RandomNumberGenerator
@@ -417,25 +421,25 @@ Module Common
     Public Sub CheckUpdaterFile()
         Try
             'The Updater file is a bit special, it is a runtime program that will replace the main Updater. NEed to copy it ove properly
-            If IO.File.Exists("Downloads\Updater.exe") Then
+            If IO.File.Exists("Downloads/Updater.exe") Then
                 ' File.Copy without the overwrite flag fails when the target exists, so the old
                 ' backup and the current file are deleted before each copy.
-                If IO.File.Exists("backups\Updater.exe") Then IO.File.Delete("backups\Updater.exe")
-                IO.File.Copy("Updater.exe", "backups\updater.exe")
+                If IO.File.Exists("Backups/Updater.exe") Then IO.File.Delete("Backups/Updater.exe")
+                IO.File.Copy("Updater.exe", "Backups/Updater.exe")
                 IO.File.Delete("Updater.exe")
 
-                IO.File.Copy("Downloads\Updater.exe", "Updater.exe")
-                IO.File.Delete("Downloads\Updater.exe")
+                IO.File.Copy("Downloads/Updater.exe", "Updater.exe")
+                IO.File.Delete("Downloads/Updater.exe")
             End If
 
             'Make a copy of the pdb file as well (used in debugging). (Note: may be invalid at this point
-            If IO.File.Exists("Downloads\Updater.pdb") Then
-                If IO.File.Exists("backups\Updater.pdb") Then IO.File.Delete("backups\Updater.pdb")
-                IO.File.Copy("Updater.pdb", "backups\updater.pdb")
+            If IO.File.Exists("Downloads/Updater.pdb") Then
+                If IO.File.Exists("Backups/Updater.pdb") Then IO.File.Delete("Backups/Updater.pdb")
+                IO.File.Copy("Updater.pdb", "Backups/Updater.pdb")
                 IO.File.Delete("Updater.pdb")
 
-                IO.File.Copy("Downloads\Updater.pdb", "Updater.pdb")
-                IO.File.Delete("Downloads\Updater.pdb")
+                IO.File.Copy("Downloads/Updater.pdb", "Updater.pdb")
+                IO.File.Delete("Downloads/Updater.pdb")
             End If
 
         Catch ex As Exception

@@ -130,8 +130,8 @@ Public Class clsGrid
         Dim rStartRow As Integer
         Dim rStartCol As Integer
 
-        rStartRow = Row \ RowGroup * RowGroup
-        rStartCol = Col \ ColGroup * ColGroup
+        rStartRow = (Row \ RowGroup) * RowGroup
+        rStartCol = (Col \ ColGroup) * ColGroup
 
         ' The rectangle uses X for the starting column and Y for the starting row. Width is the
         ' box width in columns (ColGroup) and Height is the box height in rows (RowGroup). Callers
@@ -2442,7 +2442,7 @@ Public Class clsGrid
     Private Sub VerifyPath(ByVal sFileName As String)
         Dim sPath As String
         ' checks the path for file existance and create if not existing
-        If sFileName.IndexOf("\") > 0 Then
+        If sFileName.IndexOf("/") > 0 Then
             sPath = Path.GetDirectoryName(sFileName)
             If Not Directory.Exists(sPath) Then
                 Directory.CreateDirectory(sPath)

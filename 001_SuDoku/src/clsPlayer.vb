@@ -75,12 +75,12 @@ Public Class clsPlayer
     ''' <summary>
     ''' Builds a relative path from the name, the id and the current save number, then advances the
     ''' number so each call yields a new name; for player "Ann" with id 3 and number 5 it returns
-    ''' SavedGames\Ann.3.5.sav and leaves the number at 6.
+    ''' SavedGames/Ann.3.5.sav and leaves the number at 6.
     ''' </summary>
     Public Function GetNextSaveFileName() As String
         Dim Res As String
 
-        Res = "SavedGames\" & m_Name & "." & m_PlayerID & "." & m_NextSaveNumber & ".sav"
+        Res = "SavedGames/" & m_Name & "." & m_PlayerID & "." & m_NextSaveNumber & ".sav"
         m_NextSaveNumber += 1
 
         Return Res

@@ -70,7 +70,7 @@ Public Class clsGameSettings
         Try
             Dim strFile As String
             ' The file always sits in the program's startup folder.
-            strFile = Application.StartupPath & "\Config.Xml"
+            strFile = Application.StartupPath & "/Config.Xml"
 
             Dim doc As New XmlDocument
             ' With no resolver, loading will not fetch external DTDs or entities that the file
@@ -191,6 +191,75 @@ Public Class clsGameSettings
         End Try
 
     End Sub
+
+    ''' <summary>
+    ''' Reads back what ToXML writes: the root element for PlayerId -1, otherwise that player's
+    ''' element. Where the file, the element or an attribute is absent, the value is the default
+    ''' that frmGameConfig.ResetToDefault gives, and printing is As Is at 100 percent.
+    ''' </summary>
+    Public Sub FromXML(ByVal PlayerId As Integer)
+        AutoSave = True
+        ShowInitialHelp = True
+        GridSize = 9
+        Difficulty = 5
+        ShowPossibles = True
+        StartTimeWhenCreated = True
+        HighlightRowCol = False
+        PrintScaleOption = Enum_PrintScale.Standard
+        PrintScalePct = 100
+        m_Colors = New Drawing.Color() {Drawing.Color.White, Drawing.Color.Cyan, Drawing.Color.DarkRed, _
+            Drawing.Color.LightGray, Drawing.Color.Beige, Drawing.Color.Aquamarine, Drawing.Color.Black, _
+            Drawing.Color.SlateBlue, Drawing.Color.Red, Drawing.Color.Gray, Drawing.Color.DarkGray, Drawing.Color.Black}
+        For i As Integer = 0 To 25
+            If i < 10 Then m_Symbols(i) = CStr(i) Else m_Symbols(i) = GetLetterStr(i - 9)
+        Next
+
+        Try
+            Dim strFile As String = Application.StartupPath & "/Config.Xml"
+            If Not File.Exists(strFile) Then
+                Debug.WriteLine("Settings file does not exist " & strFile)
+                Exit Sub
+            End If
+
+            Dim doc As New XmlDocument
+            doc.XmlResolver = Nothing
+            doc.Load(strFile)
+
+            Dim aXMLSettings As XmlElement
+            If PlayerId = -1 Then
+                aXMLSettings = doc.SelectSingleNode("/GameSettings")
+            Else
+                aXMLSettings = doc.SelectSingleNode("/GameSettings/Players/Player" & PlayerId)
+            End If
+            If IsNothing(aXMLSettings) Then Exit Sub
+
+            AutoSave = GetAttribute(aXMLSettings, "AutoSave", AutoSave)
+            ShowInitialHelp = GetAttribute(aXMLSettings, "ShowInitialHelp", ShowInitialHelp)
+            GridSize = GetAttribute(aXMLSettings, "GridSize", GridSize)
+            Difficulty = GetAttribute(aXMLSettings, "Difficulty", Difficulty)
+            ShowPossibles = GetAttribute(aXMLSettings, "ShowPossibles", ShowPossibles)
+            StartTimeWhenCreated = GetAttribute(aXMLSettings, "StartTimeWhenCreated", StartTimeWhenCreated)
+            HighlightRowCol = GetAttribute(aXMLSettings, "HighlightRowCol", HighlightRowCol)
+            PrintScaleOption = CInt(GetAttribute(aXMLSettings, "PrintScaleOption", CInt(PrintScaleOption)))
+            PrintScalePct = GetAttribute(aXMLSettings, "PrintScalePct", PrintScalePct)
+
+            Dim aXMLColors As XmlElement = aXMLSettings.SelectSingleNode("Colors")
+            Dim aXMLSymbols As XmlElement = aXMLSettings.SelectSingleNode("Symbols")
+            For i As Integer = 0 To 11
+                m_Colors(i) = Drawing.Color.FromArgb(GetAttribute(aXMLColors, "Color" & i, m_Colors(i).ToArgb))
+            Next
+            For i As Integer = 0 To 25
+                m_Symbols(i) = GetAttribute(aXMLSymbols, "Sym" & i, m_Symbols(i))
+            Next
+        Catch ex As Exception
+            Debug.WriteLine("Error Loading Game settings " & ex.ToString)
+        End Try
+    End Sub
+
+    Private Function GetAttribute(ByVal aNode As XmlElement, ByVal sName As String, ByVal sDefault As String) As String
+        If IsNothing(aNode) OrElse Not aNode.HasAttribute(sName) Then Return sDefault
+        Return aNode.Attributes(sName).Value
+    End Function
 
 End Class
 

@@ -42,7 +42,7 @@ Partial Class ctlAllNums
         '
         'lbl9
         '
-        Me.lbl9.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lbl9.Font = New System.Drawing.Font("Microsoft Sans Serif", 6.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lbl9.ForeColor = System.Drawing.SystemColors.ControlDarkDark
         Me.lbl9.Location = New System.Drawing.Point(24, 24)
         Me.lbl9.Name = "lbl9"
@@ -52,7 +52,7 @@ Partial Class ctlAllNums
         '
         'lbl3
         '
-        Me.lbl3.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lbl3.Font = New System.Drawing.Font("Microsoft Sans Serif", 6.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lbl3.ForeColor = System.Drawing.SystemColors.ControlDarkDark
         Me.lbl3.Location = New System.Drawing.Point(0, 24)
         Me.lbl3.Name = "lbl3"
@@ -62,7 +62,7 @@ Partial Class ctlAllNums
         '
         'lbl4
         '
-        Me.lbl4.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lbl4.Font = New System.Drawing.Font("Microsoft Sans Serif", 6.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lbl4.ForeColor = System.Drawing.SystemColors.ControlDarkDark
         Me.lbl4.Location = New System.Drawing.Point(12, 0)
         Me.lbl4.Name = "lbl4"
@@ -72,7 +72,7 @@ Partial Class ctlAllNums
         '
         'lbl5
         '
-        Me.lbl5.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lbl5.Font = New System.Drawing.Font("Microsoft Sans Serif", 6.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lbl5.ForeColor = System.Drawing.SystemColors.ControlDarkDark
         Me.lbl5.Location = New System.Drawing.Point(12, 12)
         Me.lbl5.Name = "lbl5"
@@ -82,7 +82,7 @@ Partial Class ctlAllNums
         '
         'lbl6
         '
-        Me.lbl6.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lbl6.Font = New System.Drawing.Font("Microsoft Sans Serif", 6.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lbl6.ForeColor = System.Drawing.SystemColors.ControlDarkDark
         Me.lbl6.Location = New System.Drawing.Point(12, 24)
         Me.lbl6.Name = "lbl6"
@@ -92,7 +92,7 @@ Partial Class ctlAllNums
         '
         'lbl7
         '
-        Me.lbl7.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lbl7.Font = New System.Drawing.Font("Microsoft Sans Serif", 6.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lbl7.ForeColor = System.Drawing.SystemColors.ControlDarkDark
         Me.lbl7.Location = New System.Drawing.Point(24, 0)
         Me.lbl7.Name = "lbl7"
@@ -102,7 +102,7 @@ Partial Class ctlAllNums
         '
         'lbl8
         '
-        Me.lbl8.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lbl8.Font = New System.Drawing.Font("Microsoft Sans Serif", 6.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lbl8.ForeColor = System.Drawing.SystemColors.ControlDarkDark
         Me.lbl8.Location = New System.Drawing.Point(24, 12)
         Me.lbl8.Name = "lbl8"
@@ -112,7 +112,7 @@ Partial Class ctlAllNums
         '
         'lbl1
         '
-        Me.lbl1.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lbl1.Font = New System.Drawing.Font("Microsoft Sans Serif", 6.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lbl1.ForeColor = System.Drawing.SystemColors.ControlDarkDark
         Me.lbl1.Location = New System.Drawing.Point(0, 0)
         Me.lbl1.Name = "lbl1"
@@ -122,7 +122,7 @@ Partial Class ctlAllNums
         '
         'lbl2
         '
-        Me.lbl2.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lbl2.Font = New System.Drawing.Font("Microsoft Sans Serif", 6.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lbl2.ForeColor = System.Drawing.SystemColors.ControlDarkDark
         Me.lbl2.Location = New System.Drawing.Point(0, 12)
         Me.lbl2.Name = "lbl2"

@@ -46,6 +46,16 @@ Public Class ctlAllNums
     End Sub
 
     ''' <summary>
+    ''' Hides the nine candidate labels and gives them the possible-text colour of the settings.
+    ''' </summary>
+    Public Sub ResetPossibles()
+        For Each lbl As Control In Controls
+            lbl.Visible = False
+        Next
+        ResetColors()
+    End Sub
+
+    ''' <summary>
     ''' The tip goes on each label rather than on the control, because the visible labels cover the
     ''' control's whole surface. Calling this again with the same ToolTip replaces the earlier text.
     ''' </summary>

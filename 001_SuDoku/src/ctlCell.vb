@@ -209,7 +209,7 @@ Public Class ctlCell
     ''' The stored value is the symbol index; the label shows the text that GetSymbolText maps it
     ''' to.
     ''' </summary>
-    Public Property Number(ByVal IsBase As Boolean) As Integer
+    Public Property Number(Optional ByVal IsBase As Boolean = False) As Integer
         Get
             Return m_Number
         End Get
@@ -221,6 +221,13 @@ Public Class ctlCell
         End Set
     End Property
 
+
+    ''' <summary>
+    ''' Shows or hides candidate label Index with the text of symbol Sym.
+    ''' </summary>
+    Public Sub SetPossibleNumber(ByVal Index As Integer, ByVal Sym As Integer, ByVal IsPossible As Boolean)
+        CtlAllNums1(Index, Sym) = IsPossible
+    End Sub
 
     ''' <summary>
     ''' Called from the paint of both the label and the control itself, because the label docks to

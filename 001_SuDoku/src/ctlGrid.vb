@@ -143,7 +143,7 @@ Public Class ctlGrid
     ''' <summary>
     ''' Gives direct access to a cell with no bounds check, so an index outside the board throws.
     ''' </summary>
-    ReadOnly Default Public Property Cells(ByVal Row As Integer, ByVal Col As Integer) As ctlCell
+    ReadOnly Default Public Property Item(ByVal Row As Integer, ByVal Col As Integer) As ctlCell
         Get
             Return m_Cells(Row, Col)
         End Get
@@ -485,6 +485,27 @@ Public Class ctlGrid
         Me.Parent.Invalidate()
 
     End Function
+
+    ''' <summary>
+    ''' Thin lines part the cells; thick lines run round each RowGroup x ColGroup box and round the
+    ''' board's edge.
+    ''' </summary>
+    Private Sub SetCellBorders(ByVal aCell As ctlCell)
+        SetOneBorder(aCell, ctlCell.Enum_Side.Left, aCell.Col Mod m_ColGroup = 0)
+        SetOneBorder(aCell, ctlCell.Enum_Side.Right, (aCell.Col + 1) Mod m_ColGroup = 0)
+        SetOneBorder(aCell, ctlCell.Enum_Side.Top, aCell.Row Mod m_RowGroup = 0)
+        SetOneBorder(aCell, ctlCell.Enum_Side.Bottom, (aCell.Row + 1) Mod m_RowGroup = 0)
+    End Sub
+
+    Private Sub SetOneBorder(ByVal aCell As ctlCell, ByVal Side As ctlCell.Enum_Side, ByVal IsBoxEdge As Boolean)
+        If IsBoxEdge Then
+            aCell(Side) = m_BoxWidth
+            aCell.BorderColor(Side) = g_Settings(Enum_ColorTypes.BigGridLine)
+        Else
+            aCell(Side) = m_GridWidth
+            aCell.BorderColor(Side) = g_Settings(Enum_ColorTypes.SmallGridLine)
+        End If
+    End Sub
 
     ''' <summary>
     ''' Clears the error flag on every cell. InitGrid must have built the array first.

@@ -142,11 +142,11 @@ Partial Public Class frmGameConfig
         cboGridSize.Text = g_Settings.GridSize
         cboDifficultity.Text = g_Settings.Difficulty
 
-        ' Any stored value other than FitToPage or ManualScale selects As Is. Setting Checked
+        ' Any stored value other than FitToPage or Manual selects As Is. Setting Checked
         ' raises CheckedChanged, which updates whether txtScale is enabled.
         Select Case CType(g_Settings.PrintScaleOption, Enum_PrintScale)
             Case Enum_PrintScale.FitToPage : rbFit.Checked = True
-            Case Enum_PrintScale.ManualScale : rbScale.Checked = True
+            Case Enum_PrintScale.Manual : rbScale.Checked = True
             Case Else : rbStandard.Checked = True
         End Select
         txtScale.Text = g_Settings.PrintScalePct
@@ -216,6 +216,51 @@ Partial Public Class frmGameConfig
                     End If
                 Next
         End Select
+    End Sub
+
+    ''' <summary>
+    ''' The inverse of LoadConfigInfo: every control is written back into g_Settings, which is then
+    ''' saved for this player before the dialog closes.
+    ''' </summary>
+    Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim i As Integer
+        g_Settings.ShowInitialHelp = chkInitialHelp.Checked
+        g_Settings.AutoSave = chkAutoSave.Checked
+        g_Settings.HighlightRowCol = chkHighlightRowCol.Checked
+        g_Settings.ShowPossibles = chkShowPossibles.Checked
+        g_Settings.StartTimeWhenCreated = Not chkStartOnFirstItem.Checked
+        g_Settings.GridSize = cboGridSize.Text
+        g_Settings.Difficulty = cboDifficultity.Text
+
+        If rbFit.Checked Then
+            g_Settings.PrintScaleOption = Enum_PrintScale.FitToPage
+        ElseIf rbScale.Checked Then
+            g_Settings.PrintScaleOption = Enum_PrintScale.Manual
+        Else
+            g_Settings.PrintScaleOption = Enum_PrintScale.Standard
+        End If
+        g_Settings.PrintScalePct = txtScale.Text
+
+        g_Settings(Enum_ColorTypes.NormalBack) = cmdNormal.BackColor
+        g_Settings(Enum_ColorTypes.MouseOverBack) = cmdMouseOver.BackColor
+        g_Settings(Enum_ColorTypes.ActiveRowColBack) = cmdActiveRowCol.BackColor
+        g_Settings(Enum_ColorTypes.ActiveBack) = cmdActiveSq.BackColor
+        g_Settings(Enum_ColorTypes.HighlightBack) = cmdHighlightSym.BackColor
+
+        g_Settings(Enum_ColorTypes.BaseSymFore) = cmdBaseText.BackColor
+        g_Settings(Enum_ColorTypes.ErrorSymFore) = cmdErrorText.BackColor
+        g_Settings(Enum_ColorTypes.PossibleSymFore) = cmdPossibleText.BackColor
+        g_Settings(Enum_ColorTypes.UserSymFore) = CmdUserText.BackColor
+
+        g_Settings(Enum_ColorTypes.ActiveBorder) = cmdActiveGrid.BackColor
+        g_Settings(Enum_ColorTypes.BigGridLine) = CmdBigGrid.BackColor
+        g_Settings(Enum_ColorTypes.SmallGridLine) = cmdSmallGrid.BackColor
+
+        For i = 0 To 25
+            g_Settings.Symbols(i) = m_txtsyms(i).Text
+        Next
+        SaveGameSettings(m_playerID)
+        Close()
     End Sub
 
     Private Sub cmdExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdExit.Click

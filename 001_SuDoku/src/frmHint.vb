@@ -268,7 +268,7 @@ Public Class frmHint
                         m_Hint.Reason = m_Hint.Reason & vbCrLf & WhyNotaNum(m_Hint.Row, m_Hint.Col, i)
                     End If
                 Next i
-            Case Enum_HintType.AreaRows
+            Case Enum_HintType.AreaRow
                 m_Hint.Reason = "Row " & m_Hint.Row + 1 & ", Column " & m_Hint.Col + 1 & " is a " & GetSymbolText(m_Hint.Num)
                 m_Hint.Reason = m_Hint.Reason & " because it is the only square in row " & m_Hint.Row + 1 & " that can be a " & GetSymbolText(m_Hint.Num) & ":" & vbCrLf
                 ' For a row hint, the same Num is explained away for every other square in that
@@ -278,7 +278,7 @@ Public Class frmHint
                         m_Hint.Reason = m_Hint.Reason & vbCrLf & WhyNotaNum(m_Hint.Row, c, m_Hint.Num)
                     End If
                 Next
-            Case Enum_HintType.AreaCols
+            Case Enum_HintType.AreaCol
                 m_Hint.Reason = "Row " & m_Hint.Row + 1 & ", Column " & m_Hint.Col + 1 & " is a " & GetSymbolText(m_Hint.Num)
                 m_Hint.Reason = m_Hint.Reason & " because it is the only square in column " & m_Hint.Col + 1 & " that can be a " & GetSymbolText(m_Hint.Num) & ":" & vbCrLf
                 For r = 0 To m_Grid.Rows - 1
@@ -286,7 +286,7 @@ Public Class frmHint
                         m_Hint.Reason = m_Hint.Reason & vbCrLf & WhyNotaNum(r, m_Hint.Col, m_Hint.Num)
                     End If
                 Next
-            Case Enum_HintType.AreaBoxes
+            Case Enum_HintType.AreaBox
                 m_Hint.Reason = "Row " & m_Hint.Row + 1 & ", Column " & m_Hint.Col + 1 & " is a " & GetSymbolText(m_Hint.Num)
                 m_Hint.Reason = m_Hint.Reason & " because it is the only square in that box than can be a " & GetSymbolText(m_Hint.Num) & ":" & vbCrLf
                 For i = BoxArea.Y To BoxArea.Y + BoxArea.Height - 1

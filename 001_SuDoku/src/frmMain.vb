@@ -826,11 +826,11 @@ Public Class frmMain
             aBitmap = CtlGrid1.PaintToBitmap()
             PrintSize = 640
       Select Case ScaleOption
-        Case Enum_PrintScale.fNone
+        Case Enum_PrintScale.Standard
           ScalePct = 1
-        Case Enum_PrintScale.FpercentWasEntered
+        Case Enum_PrintScale.Manual
           ScalePct = CSng(ScalePct / 100)
-        Case Enum_PrintScale.fWidth
+        Case Enum_PrintScale.FitToPage
           ScalePct = CSng(PrintSize / aBitmap.Width)
       End Select
       If ScalePct <> 1 Then
@@ -1084,11 +1084,11 @@ Public Class frmMain
                 End If
             End If
 
-            fname = m_DefaultPlayer.SavedGames.Item(0).FileName
+            fname = m_DefaultPlayer.SavedGames(0).FileName
             If fname.Length = 0 Then
                 m_DefaultPlayer.SaveAGame("default")
                 m_DefaultPlayer.UpdateOnePlayer()
-                fname = m_DefaultPlayer.SavedGames.Item(0).FileName
+                fname = m_DefaultPlayer.SavedGames(0).FileName
             End If
             If fname.Length = 0 Then Return False
             If CtlGrid1.IsInitialized Then SaveGame(fname)
@@ -1101,7 +1101,7 @@ Public Class frmMain
     Public Function LoadDefaultGame() As Boolean
         Try
             Dim fname As String
-            fname = m_DefaultPlayer.SavedGames.Item(0).FileName
+            fname = m_DefaultPlayer.SavedGames(0).FileName
             If fname.Length = 0 Then Return False
             If Not File.Exists(fname) Then Return False
             LoadGame(fname)

@@ -4,7 +4,7 @@ Public Class frmSelectSaveGame
     ''' Relative path, so it resolves against the process's current directory; both FileName and
     ''' InitForm build on it.
     ''' </summary>
-    Private Const sDir As String = "SavedGames\Manual"
+    Private Const sDir As String = "SavedGames/Manual"
     ''' <summary>
     ''' Set True only once the Save or Load check passes and cleared by Cancel, so the caller reads
     ''' OK after the dialog closes to decide whether to act.
@@ -27,13 +27,13 @@ Public Class frmSelectSaveGame
 	End Sub
 
     ''' <summary>
-    ''' Turns the typed name into a path, e.g. "game1" gives SavedGames\Manual\game1.sav; an empty
+    ''' Turns the typed name into a path, e.g. "game1" gives SavedGames/Manual/game1.sav; an empty
     ''' box gives an empty string, and the setter takes a bare name rather than a path.
     ''' </summary>
     Public Property FileName() As String
         Get
             If txtName.Text.Length > 0 Then
-                Return sDir & "\" & txtName.Text & ".sav"
+                Return sDir & "/" & txtName.Text & ".sav"
 
             End If
             Return ""

@@ -11,7 +11,7 @@ Public Class frmMain
         Dim files As String() = Directory.GetFiles(SourceDir)
         Dim destFileName As String = String.Empty
         Dim sBackupDir As String
-        sBackupDir = "Backups\" + Path.GetFileNameWithoutExtension(sBackupName)
+        sBackupDir = "Backups/" + Path.GetFileNameWithoutExtension(sBackupName)
         Directory.CreateDirectory(sBackupDir)
 
         'every file in the directory
@@ -20,13 +20,13 @@ Public Class frmMain
                 'if the target exists, delete it
                 destFileName = destDir & Path.GetFileName(strFrom)
                 If Not destFileName.ToUpper().StartsWith("UPDATER", StringComparison.Ordinal) Then
-                    If File.Exists(sBackupDir + "\" & destFileName) Then
-                        Debug.WriteLine("Deleting file " + sBackupDir + "\" + destFileName)
-                        File.Delete(sBackupDir + "\" & destFileName)
+                    If File.Exists(sBackupDir + "/" & destFileName) Then
+                        Debug.WriteLine("Deleting file " + sBackupDir + "/" + destFileName)
+                        File.Delete(sBackupDir + "/" & destFileName)
                     End If
                     If File.Exists(destFileName) Then
-                        Debug.WriteLine("copy file " + destFileName + " to " + sBackupDir + "\" + destFileName)
-                        File.Copy(destFileName, sBackupDir + "\" & destFileName)
+                        Debug.WriteLine("copy file " + destFileName + " to " + sBackupDir + "/" + destFileName)
+                        File.Copy(destFileName, sBackupDir + "/" & destFileName)
                     End If
                     If destFileName <> Path.GetFileName(sBackupName) Then
                         If File.Exists(destFileName) Then
@@ -97,7 +97,7 @@ Public Class frmMain
             Dim byte_size As Integer = 1 * &H400
 
             ' create file on hard drive
-            Dim filestr As FileStream = New FileStream("Downloads\" + Path.GetFileName(sFile), FileMode.Create)
+            Dim filestr As FileStream = New FileStream("Downloads/" + Path.GetFileName(sFile), FileMode.Create)
             Dim bin_writer As BinaryWriter = New BinaryWriter(filestr)
 
             'send a GET request to the specified file
@@ -152,7 +152,7 @@ Public Class frmMain
 
                 'set up last file downloaded
 
-                Dim my_process As Process = Process.Start("Downloads\" + Path.GetFileName(sFile))
+                Dim my_process As Process = Process.Start("Downloads/" + Path.GetFileName(sFile))
                 my_process.WaitForExit()
 
                 'copy downloaded files
@@ -165,8 +165,8 @@ Public Class frmMain
                 m_Form.CopyDir("Downloads", "", sFile)
                 For Each sDir In sDirectories
                     sTargetDir = sDir.Substring(10)
-                    Debug.WriteLine("Copy Directory " + sDir + " To " + sTargetDir + "\")
-                    m_Form.CopyDir(sDir, sTargetDir + "\", sFile)
+                    Debug.WriteLine("Copy Directory " + sDir + " To " + sTargetDir + "/")
+                    m_Form.CopyDir(sDir, sTargetDir + "/", sFile)
                 Next
 
             End If
