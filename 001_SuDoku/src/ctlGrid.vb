@@ -562,11 +562,11 @@ Public Class ctlGrid
         Dim keyname As String = KeyConverter.ConvertToString(e.KeyData)
         Dim sNum As String
         If e.Control Then
-            Dim nKeyVal As Integer = e.KeyValue
+            Dim nKeyVal As Integer = e.KeyCode
             If nKeyVal = System.Windows.Forms.Keys.Z Then
                 ProcessUndo()
             ElseIf nKeyVal >= 96 AndAlso nKeyVal <= 105 Then
-                nNum = e.KeyValue - 96
+                nNum = nKeyVal - 96
                 If IsValidSymbol(nNum) Then
                     If CellNumType(row, col) = ctlCell.Enum_NumType.User Then
                         m_Cells(row, col).TogglePossible(GetSymbolIndex(nNum))
@@ -578,7 +578,7 @@ Public Class ctlGrid
                     ErrorSound()
                 End If
             ElseIf nKeyVal >= 48 AndAlso nKeyVal <= 57 Then
-                nNum = e.KeyValue - 48
+                nNum = nKeyVal - 48
                 If IsValidSymbol(nNum) Then
                     If CellNumType(row, col) = ctlCell.Enum_NumType.User And GetSymbolIndex(nNum) > 0 Then
                         m_Cells(row, col).TogglePossible(GetSymbolIndex(nNum))
@@ -589,7 +589,7 @@ Public Class ctlGrid
                 End If
             ElseIf nKeyVal >= Asc("A") AndAlso nKeyVal <= Asc("Z") Then
                 ' Rebuilds the letter from its key code. Example: 67 gives C.
-                sNum = Chr(Asc("A") + (e.KeyValue - Asc("A")))
+                sNum = Chr(Asc("A") + (nKeyVal - Asc("A")))
                 If IsValidSymbol(sNum) Then
                     If CellNumType(row, col) = ctlCell.Enum_NumType.User And GetSymbolIndex(sNum) > 0 Then
                         m_Cells(row, col).TogglePossible(GetSymbolIndex(sNum))
@@ -607,7 +607,7 @@ Public Class ctlGrid
         If e.Alt Then
             Exit Sub
         End If
-        Select Case e.KeyValue
+        Select Case e.KeyCode
             ' Shift+Tab moves backward.
             Case Keys.Tab
                 MoveToNextCell(e.Shift)
