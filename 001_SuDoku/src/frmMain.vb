@@ -1250,7 +1250,7 @@ Public Class frmMain
                 If IsVersionGreater(cNode.Attributes.Item(0).Value) Then
                     Dim url As String = cNode.Attributes.Item(1).Value()
                     If MsgBox("Update available - version " & cNode.Attributes.Item(0).Value & " Would you like to install it", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
-                        Dim myPI As New ProcessStartInfo("Updater.exe")
+                        Dim myPI As New ProcessStartInfo(Path.GetFullPath("Updater.exe"))
                         myPI.Arguments = "http://updates.example/user/" & url
                         myPI.CreateNoWindow = False
                         myPI.UseShellExecute = False
