@@ -414,7 +414,7 @@ Module Common
     End Function
 
     ''' <summary>
-    ''' Swaps in a downloaded Updater. The current file is copied to backups, replaced by the one in
+    ''' Swaps in a downloaded Updater. The current file is copied to Backups, replaced by the one in
     ''' Downloads, and the download is removed; the pdb file gets the same steps. All paths are
     ''' relative to the current working directory.
     ''' </summary>
