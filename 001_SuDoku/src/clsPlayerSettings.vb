@@ -215,7 +215,7 @@ Public Class clsGameSettings
         Next
 
         Try
-            Dim strFile As String = Application.StartupPath & "/Config.Xml"
+            Dim strFile As String = Application.StartupPath & "/" & SettingsFile
             If Not File.Exists(strFile) Then
                 Debug.WriteLine("Settings file does not exist " & strFile)
                 Exit Sub

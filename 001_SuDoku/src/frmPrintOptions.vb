@@ -35,7 +35,6 @@ Public Class frmPrintOptions
                 Case Enum_PrintScale.Manual : rbScale.Checked = True
                 Case Else : rbStandard.Checked = True
             End Select
-            txtScale.Enabled = rbScale.Checked
         End Set
     End Property
 

@@ -1,7 +1,7 @@
 Public Class PlayerTests
     Inherits ScratchFolder
 
-    Private Shared Function AddPlayer(ByVal players As clsPlayers, ByVal sName As String) As clsPlayer
+    Friend Shared Function AddPlayer(ByVal players As clsPlayers, ByVal sName As String) As clsPlayer
         Dim p As New clsPlayer
         p.PlayerName = sName
         players.AddPlayer(p, True)

@@ -36,10 +36,7 @@ Public Class SavedGameTests
     Public Sub NewPlayerKeepsItsDefaultSaveFile()
         Dim players As New clsPlayers
         players.LoadPlayers()
-        Dim p As New clsPlayer
-        p.PlayerName = "Ann"
-        players.AddPlayer(p, True)
-        players.SavePlayers()
+        Dim p As clsPlayer = PlayerTests.AddPlayer(players, "Ann")
 
         Dim reloaded() As clsPlayer = New clsPlayers().LoadPlayers()
         Assert.Single(reloaded)

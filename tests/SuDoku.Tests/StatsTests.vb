@@ -5,10 +5,7 @@ Public Class StatsTests
     Public Sub SolvedGamesAreCountedSavedAndReset()
         Dim players As New clsPlayers
         players.LoadPlayers()
-        Dim p As New clsPlayer
-        p.PlayerName = "Ann"
-        players.AddPlayer(p, True)
-        players.SavePlayers()
+        Dim p As clsPlayer = PlayerTests.AddPlayer(players, "Ann")
 
         p.UpdateStats(9, 5, 100)
         p.UpdateStats(9, 5, 60)
