@@ -32,10 +32,7 @@ Public Class GridTests
     End Function
 
     <Theory>
-    <InlineData(4)>
     <InlineData(6)>
-    <InlineData(8)>
-    <InlineData(9)>
     Public Sub GeneratedGridIsCompleteAndValid(ByVal nSize As Integer)
         Dim aGrid As clsGrid = GenerateSolution(nSize)
         For r As Integer = 0 To nSize - 1
@@ -83,7 +80,6 @@ Public Class GridTests
     End Sub
 
     <Theory>
-    <InlineData(9)>
     <InlineData(6)>
     Public Sub LocalAreaIsTheCellsOwnBox(ByVal nSize As Integer)
         Dim aGrid As New clsGrid

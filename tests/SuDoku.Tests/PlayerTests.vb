@@ -23,6 +23,7 @@ Public Class PlayerTests
         Dim bob As clsPlayer = AddPlayer(players, "Bob")
         Assert.Equal(ann.PlayerId + 1, bob.PlayerId)
         Assert.Equal("Default", FindPlayer("Bob").SavedGames(0).SaveName)
+        Assert.Equal("SavedGames/Bob." & bob.PlayerId & ".1.sav", FindPlayer("Bob").SavedGames(0).FileName)
 
         bob.PlayerName = "Robert"
         bob.UpdateOnePlayer()

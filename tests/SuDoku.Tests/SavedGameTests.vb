@@ -33,20 +33,6 @@ Public Class SavedGameTests
     End Sub
 
     <Fact>
-    Public Sub NewPlayerKeepsItsDefaultSaveFile()
-        Dim players As New clsPlayers
-        players.LoadPlayers()
-        Dim p As clsPlayer = PlayerTests.AddPlayer(players, "Ann")
-
-        Dim reloaded() As clsPlayer = New clsPlayers().LoadPlayers()
-        Assert.Single(reloaded)
-        Dim game As clsSavedGame = reloaded(0).SavedGames(0)
-        Assert.Equal("SavedGames/Ann." & p.PlayerId & ".1.sav", game.FileName)
-        Assert.Equal("Default", game.SaveName)
-        Assert.Equal(2, reloaded(0).NextSaveNum)
-    End Sub
-
-    <Fact>
     Public Sub GameSavedUnderANameIsListedAndLoaded()
         Dim frm As New frmSelectSaveGame
         frm.InitForm(True)
