@@ -73,6 +73,7 @@ Public Class ctlCell
 
         ' The tooltip is created once and reused for all three surfaces by DoMouseEnter.
         m_ToolTip = New System.Windows.Forms.ToolTip
+        m_ToolTip.ShowAlways = True
 
         ' Runs after InitializeComponent because it sets the child controls' colors; new borders
         ' start with width 0, so none are drawn until a width is set.

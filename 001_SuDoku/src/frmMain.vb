@@ -810,6 +810,9 @@ Public Class frmMain
         DisplayGrid(m_grid, True)
         If Not m_CompletedGrid.VerifyGrid(True, False) Then MsgBox("This base puzzle does not have a solution")
         StartTimer()
+        cmdCheck.Enabled = True
+        cmdSolve.Enabled = True
+        cmdReset.Enabled = True
         m_SettingBase = False
         CtlGrid1.Focus()
     End Sub
@@ -1129,6 +1132,7 @@ Public Class frmMain
       sbPanUser.Text = m_DefaultPlayer.PlayerName
       LoadGameSettings(m_DefaultPlayer.PlayerId)
       DoDefaults()
+      UpdateScreenStats(txtSize.Text, txtDifficulity.Text)
       If Not LoadDefaultGame() Then
         CtlGrid1.ResetGrid()
         Timer1.Stop()
@@ -1217,7 +1221,11 @@ Public Class frmMain
                     Common.g_DemoMode = True
                 Else
                     MsgBox("15 Day Trial period has ended")
-                    System.Diagnostics.Process.Start("www.puzzle-shop.example")
+                    Try
+                        System.Diagnostics.Process.Start("www.puzzle-shop.example")
+                    Catch ex As Exception
+                        Debug.WriteLine("Error opening the shop page " & ex.ToString)
+                    End Try
                     Return False
                 End If
             End If

@@ -3,6 +3,7 @@
 ''' and Common calls that those handlers make.
 ''' </summary>
 Public Class OwnPuzzleTests
+    Inherits ScratchFolder
 
     ''' <summary>
     ''' Set As Base: assigned cells become Base and the rest User, then the puzzle is solved.
@@ -56,5 +57,29 @@ Public Class OwnPuzzleTests
         entered.Items(0, 3).Num = 1
         entered.Items(0, 3).Assigned = True
         Assert.False(SetAsBase(entered).VerifyGrid(True, False))
+    End Sub
+
+    <Fact>
+    Public Sub SetAsBaseOnAClearedGridEnablesCheckSolveAndReset()
+        LoadGameSettings(-1)
+        GetSymbols(4)
+        Dim frm As frmMain = NewMainForm()
+        Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        ' As Clear leaves it: an empty 4 x 4 grid, shown.
+        Dim cleared As New clsGrid
+        cleared.GenerateGrid(4, 0, True)
+        GetType(frmMain).GetField("m_grid", flags).SetValue(frm, cleared)
+        GetType(frmMain).GetField("m_CreateGridSize", flags).SetValue(frm, 4)
+        frm.CtlSymolTool1.InitCtl(4)
+        frm.CtlGrid1.InitGrid(4, 4, 2, 2)
+        GetType(frmMain).GetMethod("DisplayGrid", flags).Invoke(frm, New Object() {cleared, True})
+        frm.CtlGrid1.CellVal(0, 0) = 1
+        frm.CtlGrid1.CellVal(1, 2) = 1
+        frm.CtlGrid1.CellVal(2, 1) = 2
+        frm.CtlGrid1.CellVal(3, 3) = 4
+
+        GetType(frmMain).GetMethod("cmdSet_Click", flags).Invoke(frm, New Object() {Nothing, EventArgs.Empty})
+        Assert.Equal({True, True, True}, {frm.cmdCheck.Enabled, frm.cmdSolve.Enabled, frm.cmdReset.Enabled})
+        frm.Dispose()
     End Sub
 End Class

@@ -7,8 +7,7 @@ Public Class PrintTests
     Public Sub GridImageIsScaledAsChosen()
         LoadGameSettings(-1)
         GetSymbols(9)
-        Dim frm As New frmMain
-        CType(GetType(frmMain).GetField("m_SplashScreen", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(frm), Form).Close()
+        Dim frm As frmMain = NewMainForm()
         frm.CtlGrid1.InitGrid(9, 9, 3, 3)
         Dim getImage As MethodInfo = GetType(frmMain).GetMethod("GetFormImage", BindingFlags.NonPublic Or BindingFlags.Instance)
 

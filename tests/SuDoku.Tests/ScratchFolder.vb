@@ -17,6 +17,15 @@ Public MustInherit Class ScratchFolder
         g_Settings = Nothing
     End Sub
 
+    ''' <summary>
+    ''' The main form as its constructor leaves it, before Load, with its splash screen closed.
+    ''' </summary>
+    Protected Shared Function NewMainForm() As frmMain
+        Dim frm As New frmMain
+        CType(GetType(frmMain).GetField("m_SplashScreen", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm), Form).Close()
+        Return frm
+    End Function
+
     Private Shared Sub DeleteStartupFiles()
         File.Delete(Application.StartupPath & "/Config.Xml")
         File.Delete(Application.StartupPath & "/Players.Xml")

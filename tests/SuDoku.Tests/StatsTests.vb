@@ -26,4 +26,23 @@ Public Class StatsTests
         p.SaveMe()
         Assert.Equal(0, New clsPlayers().LoadPlayers()(0).Stats.TotalGames(9, 5))
     End Sub
+
+    <Fact>
+    Public Sub LoginShowsTheNewPlayersStatistics()
+        Dim players As New clsPlayers
+        players.LoadPlayers()
+        Dim ann As clsPlayer = PlayerTests.AddPlayer(players, "Ann")
+        Dim rob As clsPlayer = PlayerTests.AddPlayer(players, "Rob")
+        rob.UpdateStats(9, 5, 60)
+        players.RememberMe = True
+        Dim frm As frmMain = NewMainForm()
+        For Each p As clsPlayer In {ann, rob}
+            players.SavedID = p.PlayerId
+            players.SavePlayers()
+            frm.ProcessLogin(True)
+        Next
+        Assert.Equal("Statistics for Grid Size 9 Difficultity 5 for player Rob", frm.gbStats.Text)
+        Assert.Equal("1", frm.txtTotalGames.Text)
+        frm.Dispose()
+    End Sub
 End Class
