@@ -1,6 +1,6 @@
 ''' <summary>
-''' Clear, Set As Base and Unset Base run inside frmMain's handlers; these tests make the clsGrid
-''' and Common calls that those handlers make.
+''' Clear, Set As Base and Unset Base run inside frmMain's handlers; the first tests make the clsGrid
+''' and Common calls that those handlers make, the last runs Set As Base's own handler.
 ''' </summary>
 Public Class OwnPuzzleTests
     Inherits ScratchFolder
