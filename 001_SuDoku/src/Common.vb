@@ -168,9 +168,8 @@ Module Common
     Public Sub TraceTimeMS(ByVal sMsg As String, ByVal StartTime As DateTime)
         Dim Elapsed As Integer
 
-        ' Builds milliseconds from the seconds difference times 1000, plus the difference between
-        ' the millisecond parts of the two times.
-        Elapsed = (DateDiff(DateInterval.Second, StartTime, Now) * 1000) + (Now.Millisecond - StartTime.Millisecond)
+        ' Whole milliseconds between the start time and now.
+        Elapsed = CInt(Now.Subtract(StartTime).TotalMilliseconds)
 
         Debug.WriteLine(sMsg & " TotalTime :" & TimeStringMS(Elapsed))
     End Sub

@@ -598,7 +598,7 @@ Public Class clsGrid
         ' the m_legal array is used to store the possibles
         ' index into the list to get a number if it is in
         ' the list or 0 if not,must be zero before calling
-        If IsNothing(m_legal) Then
+        If IsNothing(m_legal) OrElse UBound(m_legal) < Rows - 1 Then
             ReDim m_legal(0 To Rows - 1)
         End If
         ' initialize the legal indicies
@@ -2151,7 +2151,8 @@ Public Class clsGrid
                     ResetGridFromHistory(currResetPoint)
                 End While
             End While
-            Return True
+            ' A cell left with no candidates stops the loop too, so only a full grid counts.
+            Return VerifyGrid(True, False)
         Catch ex As Exception
             ' Any exception during generation is logged and reported to the caller as a failed
             ' generation.

@@ -8,7 +8,7 @@ Public Class clsPlayers
     ''' Next id handed out by AddPlayer; read from and written to the NextNum attribute, defaulting
     ''' to 1 when absent.
     ''' </summary>
-    Private m_NextID As Integer
+    Private m_NextID As Integer = 1
     Private m_RememberMe As Boolean
     Private m_SavedID As Integer
 
@@ -287,7 +287,8 @@ Public Class clsPlayers
             doc.Save(sFileName)
 
         Catch ex As Exception
-            Debug.WriteLine("Error Saving Players file " & ex.ToString)
+            ' A save failure is reported to the user, as the saved-game file's own save does.
+            MsgBox("Error Saving Players file " & ex.ToString)
         End Try
     End Sub
     

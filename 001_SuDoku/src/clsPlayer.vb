@@ -88,7 +88,8 @@ Public Class clsPlayer
 
     ''' <summary>
     ''' Reloads the whole player file into a separate list, replaces every entry whose id matches
-    ''' this player with this object, and writes the file back; failures only reach debug output.
+    ''' this player with this object, and writes the file back; SavePlayers reports a failed write,
+    ''' other failures only reach debug output.
     ''' </summary>
     Public Sub UpdateOnePlayer()
         Try

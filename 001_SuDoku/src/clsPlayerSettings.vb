@@ -185,9 +185,9 @@ Public Class clsGameSettings
             ' The whole document is rewritten, including nodes this call did not change.
             doc.Save(strFile)
         Catch ex As Exception
-            ' Any failure while loading, editing or saving is only written to debug output, so the
-            ' caller gets no error back.
-            Debug.WriteLine("Error Loading Game settings " & ex.ToString)
+            ' Any failure while loading, editing or saving is reported to the user; the caller
+            ' gets no error back.
+            MsgBox("Error Saving Game settings " & ex.ToString)
         End Try
 
     End Sub

@@ -123,8 +123,12 @@ Public Class ctlAllNums
         RaiseEvent AllNumKey(e)
     End Sub
 
+    ''' <summary>
+    ''' A click by the mouse is reported by the labels' MouseUp handler below, so only other clicks
+    ''' are passed on here.
+    ''' </summary>
     Private Sub Label_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lbl9.Click, lbl8.Click, lbl7.Click, lbl6.Click, lbl5.Click, lbl4.Click, lbl3.Click, lbl2.Click, lbl1.Click
-        RaiseEvent AllNumClicked()
+        If Not TypeOf e Is MouseEventArgs Then RaiseEvent AllNumClicked()
     End Sub
 
     Private Sub label_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles lbl9.MouseEnter, lbl8.MouseEnter, lbl7.MouseEnter, lbl6.MouseEnter, lbl5.MouseEnter, lbl4.MouseEnter, lbl3.MouseEnter, lbl2.MouseEnter, lbl1.MouseEnter

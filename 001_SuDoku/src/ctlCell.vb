@@ -54,8 +54,8 @@ Public Class ctlCell
     Private m_ToolTip As System.Windows.Forms.ToolTip
 
     ''' <summary>
-    ''' Latch that keeps CtrlIsDown from being raised again while Ctrl auto-repeats; only a Ctrl
-    ''' key-up on CtlAllNums1 clears it.
+    ''' Latch that keeps CtrlIsDown from being raised again while Ctrl auto-repeats; a Ctrl key-up
+    ''' on this cell or on CtlAllNums1 clears it.
     ''' </summary>
     Private m_CtrlDown As Boolean = False
 
@@ -101,17 +101,19 @@ Public Class ctlCell
             Return m_IsSelected
         End Get
         Set(ByVal Value As Boolean)
+            Dim bWasSelected As Boolean = m_IsSelected
             m_IsSelected = Value
 
             ' Selecting takes keyboard focus so KeyDown and KeyUp reach this cell and are
-            ' forwarded with its Row and Col.
+            ' forwarded with its Row and Col. Deselecting a cell that is not selected keeps the
+            ' color it has.
             If (m_IsSelected) Then
                 Focus()
 
                 'turn bgcolor into the active color
                 BgColor = g_Settings(Enum_ColorTypes.ActiveBack)
 
-            Else
+            ElseIf bWasSelected Then
                 BgColor = m_OrigColor
 
             End If
@@ -267,6 +269,7 @@ Public Class ctlCell
                 End If
                 p = New Pen(bColor, m_Borders(2).Width * yScale)
                 e.Graphics.DrawLine(p, 0, 0, Me.Width, 0)
+                p.Dispose()
             End If
             If (m_Borders(3).Width > 0) Then
                 'bottom
@@ -278,6 +281,7 @@ Public Class ctlCell
 
                 p = New Pen(bColor, m_Borders(3).Width * yScale)
                 e.Graphics.DrawLine(p, 0, Me.Height, Me.Width, Me.Height)
+                p.Dispose()
             End If
 
             'left
@@ -289,6 +293,7 @@ Public Class ctlCell
                 End If
                 p = New Pen(bColor, m_Borders(0).Width * xScale)
                 e.Graphics.DrawLine(p, 0, 0, 0, Me.Height)
+                p.Dispose()
             End If
 
 
@@ -302,6 +307,7 @@ Public Class ctlCell
                 End If
                 p = New Pen(bColor, m_Borders(1).Width * xScale)
                 e.Graphics.DrawLine(p, Me.Width, 0, Me.Width, Me.Height)
+                p.Dispose()
             End If
 
         End With
@@ -356,7 +362,7 @@ Public Class ctlCell
         f.Left = pos.X - (f.Width / 2)
         f.Top = pos.Y + Me.Height
         f.InitForm()
-        f.cboNums.Text = Number(IsBase)
+        f.cboNums.Text = GetSymbolText(Number(IsBase))
         f.ShowDialog()
 
         ' The cell's own Number is not changed here; only the symbol index carried by
@@ -450,6 +456,10 @@ Public Class ctlCell
     Private Sub ctlCell_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyUp
 
         RaiseEvent CellKey(Row, Col, e)
+        If (e.KeyCode = Keys.ControlKey) Then
+            RaiseEvent CtrlIsUp(Row, Col)
+            m_CtrlDown = False
+        End If
 
     End Sub
 
@@ -560,7 +570,7 @@ Public Class ctlCell
     Private Sub CtlAllNums1_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles CtlAllNums1.KeyUp
 
         ' Clears the latch so the next Ctrl press raises CtrlIsDown again.
-        If (e.KeyValue = Keys.ControlKey) Then
+        If (e.KeyCode = Keys.ControlKey) Then
             RaiseEvent CtrlIsUp(Row, Col)
             m_CtrlDown = False
         End If

@@ -452,7 +452,12 @@ Public Class ctlGrid
         m_OrigWidth = Me.Width
         ' Rebuilding the board discards the undo history and all previous cell controls.
         m_history = New clsHistory
+        Dim oldCells(Me.Controls.Count - 1) As Control
+        Me.Controls.CopyTo(oldCells, 0)
         Me.Controls.Clear()
+        For Each aOldCell As Control In oldCells
+            aOldCell.Dispose()
+        Next
         ReDim m_Cells(nRows - 1, nCols - 1)
 
         For row As Integer = 0 To nRows - 1
@@ -741,6 +746,7 @@ Public Class ctlGrid
             .Width = aCell.Width * Cols
             .Height = aCell.Height * Rows
         End With
+        aCell.Dispose()
         Return aRect
     End Function
 

@@ -75,6 +75,7 @@ Public Class ctlSymolTool
             ' Uses the previous m_NumSyms, so this must run before InitCtl overwrites the count.
             ' On the first call the count is zero and nothing is removed.
             GroupBox1.Controls.Remove(m_Symbols(i - 1))
+            m_Symbols(i - 1).Dispose()
         Next
     End Sub
     Sub InitCtl(ByVal NumSyms As Integer)
@@ -87,6 +88,9 @@ Public Class ctlSymolTool
             m_NumSyms = NumSyms
 
             ReDim m_Symbols(NumSyms - 1)
+            ' Removed first, so a second InitCtl leaves the blank row with one handler of each.
+            RemoveHandler CtlOneSymbolBlank.SetSym, AddressOf SetSym
+            RemoveHandler CtlOneSymbolBlank.HighlightSym, AddressOf HighlightSym
             AddHandler CtlOneSymbolBlank.SetSym, AddressOf SetSym
             AddHandler CtlOneSymbolBlank.HighlightSym, AddressOf HighlightSym
             ' -1 marks the blank row for SetSym.

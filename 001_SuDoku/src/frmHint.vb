@@ -178,8 +178,11 @@ Public Class frmHint
     End Sub
     Private Sub cmdWhere_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdWhere.Click
         ' GetNextHint may disable this button again when no hint is found, so the enable here is
-        ' only provisional.
+        ' only provisional. The previous hint's value and reason are cleared, and Why waits for What.
         cmdWhat.Enabled = True
+        cmdWhy.Enabled = False
+        txtWhat.Text = ""
+        txtWhy.Text = ""
         GetNextHint()
     End Sub
 

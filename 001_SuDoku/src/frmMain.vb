@@ -844,6 +844,8 @@ Public Class frmMain
         Graphwin = Graphics.FromImage(ScaledBitmap)
         Graphwin.ScaleTransform(ScalePct, ScalePct)
         Graphwin.DrawImage(aBitmap, 0, 0)
+        Graphwin.Dispose()
+        aBitmap.Dispose()
         Return ScaledBitmap
       Else
         Return aBitmap
@@ -893,6 +895,7 @@ Public Class frmMain
       PrintDocument1.Print()
     End If
     CtlGrid1.ShowSelect(True)
+    CtlGrid1.HighlightSymbol(m_highlightedSym)
   End Sub
 
     Private Sub mnuPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuPrint.Click
@@ -990,7 +993,10 @@ Public Class frmMain
         Dim frm As New frmSelectSaveGame
         frm.InitForm(True)
         frm.ShowDialog()
-        If Not frm.OK Then Return
+        If Not frm.OK Then
+            frm.Dispose()
+            Return
+        End If
         Dim fname As String
         fname = frm.FileName
         frm.Dispose()
@@ -1031,6 +1037,8 @@ Public Class frmMain
             CtlGrid1.InitGrid(m_grid.Rows, m_grid.Cols, m_grid.RowGroup, m_grid.ColGroup)
             DisplayGrid(m_grid, False)
             m_StartGrid = CopyGrid(m_grid)
+            ' The loaded puzzle is solved afresh, not copied from the previous puzzle's solution.
+            m_CompletedGrid = Nothing
             SolvePuzzle(False, False)
             m_CompletedGrid = CopyGrid(m_grid)
             MoveGrid(m_StartGrid, m_grid, True)
@@ -1044,10 +1052,12 @@ Public Class frmMain
             If g_Settings.StartTimeWhenCreated Then StartTimer()
             CtlGrid1.UndoRunning = True
             DoPossibles()
+            CtlGrid1.ResumeLayout()
             CtlGrid1.Focus()
             Me.Cursor = Cursors.Default
 
         Catch ex As Exception
+            CtlGrid1.ResumeLayout()
             CtlGrid1.Visible = True
             Me.Cursor = Cursors.Default
             Debug.WriteLine("Error Loading Game " & ex.ToString)
@@ -1058,7 +1068,10 @@ Public Class frmMain
         Dim frm As New frmSelectSaveGame
         frm.InitForm(False)
         frm.ShowDialog()
-        If Not frm.OK Then Return
+        If Not frm.OK Then
+            frm.Dispose()
+            Return
+        End If
         fname = frm.FileName
         frm.Dispose()
         If fname.Length = 0 Then
@@ -1166,6 +1179,8 @@ Public Class frmMain
     m_DefaultPlayer.PlayerId = -1
     m_DefaultPlayer.PlayerName = "Default"
     ProcessLogin(True)
+    ' Elapsed then runs on this form's thread, which the help window needs.
+    m_StartupTimer.SynchronizingObject = Me
     m_StartupTimer.Start()
 
     m_SettingBase = False
@@ -1261,7 +1276,7 @@ Public Class frmMain
                         Dim myPI As New ProcessStartInfo(Path.GetFullPath("Updater.exe"))
                         myPI.Arguments = "http://updates.example/user/" & url
                         myPI.CreateNoWindow = False
-                        myPI.UseShellExecute = False
+                        myPI.UseShellExecute = True
                         myPI.ErrorDialog = True
                         myPI.WindowStyle = ProcessWindowStyle.Normal
                         myPI.Verb = "RUNAS"

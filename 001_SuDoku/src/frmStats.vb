@@ -36,8 +36,8 @@ Public Class frmStats
             totGames += aStat.TotalGames
             totTime += aStat.TotalTime
             ' Zero counts as unset, so the first value is taken and then any smaller one; for best
-            ' times 120 then 90 the result is 90.
-            If aStat.BestTime < bestTime Or bestTime = 0 Then
+            ' times 120 then 90 the result is 90. An entry with no best time (0) is passed over.
+            If aStat.BestTime > 0 And (aStat.BestTime < bestTime Or bestTime = 0) Then
                 bestTime = aStat.BestTime
 
             End If

@@ -12,7 +12,8 @@ Public Class frmMain
         Dim destFileName As String = String.Empty
         Dim sBackupDir As String
         sBackupDir = "Backups/" + Path.GetFileNameWithoutExtension(sBackupName)
-        Directory.CreateDirectory(sBackupDir)
+        Directory.CreateDirectory(sBackupDir + "/" + destDir)
+        If destDir <> "" Then Directory.CreateDirectory(destDir)
 
         'every file in the directory
         For Each strFrom As String In files
@@ -96,13 +97,13 @@ Public Class frmMain
             Dim total_bytes_read As Integer
             Dim byte_size As Integer = 1 * &H400
 
-            ' create file on hard drive
-            Dim filestr As FileStream = New FileStream("Downloads/" + Path.GetFileName(sFile), FileMode.Create)
-            Dim bin_writer As BinaryWriter = New BinaryWriter(filestr)
-
             'send a GET request to the specified file
             Dim req As WebRequest = WebRequest.Create(sFile)
             Dim response As WebResponse = req.GetResponse
+
+            ' create file on hard drive
+            Dim filestr As FileStream = New FileStream("Downloads/" + Path.GetFileName(sFile), FileMode.Create)
+            Dim bin_writer As BinaryWriter = New BinaryWriter(filestr)
 
             ' open stream from net
             Dim netstream As Stream = response.GetResponseStream
@@ -110,7 +111,7 @@ Public Class frmMain
             Dim total_bytes_to_read As Integer = CType(response.ContentLength, Integer)
             Dim bytes_read As Integer
             Dim buffer_size As Integer
-            If total_bytes_to_read < byte_size Then
+            If total_bytes_to_read >= 0 And total_bytes_to_read < byte_size Then
                 buffer_size = total_bytes_to_read
             Else
                 buffer_size = byte_size
@@ -123,9 +124,10 @@ Public Class frmMain
             m_Form.ProgressBar1.Maximum = total_bytes_to_read \ byte_size
             m_Form.ProgressBar1.Step = 1
 
-            ' read first loop
-            Do While total_bytes_read < total_bytes_to_read And m_Form.m_Canceled = False
+            ' read first loop; with no length sent (-1) read until the stream ends
+            Do While (total_bytes_read < total_bytes_to_read Or total_bytes_to_read < 0) And m_Form.m_Canceled = False
                 bytes_read = bin_reader.Read(data, 0, buffer_size)
+                If bytes_read = 0 Then Exit Do
                 total_bytes_read += bytes_read
                 bin_writer.Write(data, 0, bytes_read)
                 m_Form.ProgressBar1.PerformStep()
@@ -146,6 +148,8 @@ Public Class frmMain
 
             If (m_Form.m_Canceled = True) Then
                 MsgBox("Transfer Cancelled")
+            ElseIf total_bytes_read < total_bytes_to_read Then
+                MsgBox("Transfer Incomplete - the connection closed after " + CStr(total_bytes_read) + " of " + CStr(total_bytes_to_read) + " bytes")
             Else
 
                 MsgBox("Transfer Complete")

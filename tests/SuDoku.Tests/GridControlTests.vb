@@ -65,4 +65,47 @@ Public Class GridControlTests
             Assert.Equal(0, grid.CellVal(0, 0))
         End Using
     End Sub
+
+    ''' <summary>
+    ''' Calls a control's protected event raiser, as the framework does on real input.
+    ''' </summary>
+    Private Shared Sub Raise(ByVal ctl As Control, ByVal sMethod As String, ByVal e As EventArgs)
+        GetType(Control).GetMethod(sMethod, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) _
+            .Invoke(ctl, New Object() {e})
+    End Sub
+
+    <Fact>
+    Public Sub CtrlReleasedOnTheSelectedCellLetsTheNextDigitBeEntered()
+        Using frm As New Form
+            Dim grid As ctlGrid = MakeBoard(frm)
+            Raise(grid(0, 0), "OnKeyDown", New KeyEventArgs(Keys.ControlKey Or Keys.Control))
+            Raise(grid(0, 0), "OnKeyUp", New KeyEventArgs(Keys.ControlKey))
+            grid.CellKey(0, 0, New KeyEventArgs(Keys.D5))
+            Assert.Equal(5, grid.CellVal(0, 0))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CellsDeselectOnceCountOneClickAndAreDisposedOnRebuild()
+        Using frm As New Form
+            Dim grid As ctlGrid = MakeBoard(frm)
+            Dim normal As Color = g_Settings(Enum_ColorTypes.NormalBack)
+            Dim aCell As ctlCell = grid(4, 4)
+            aCell.IsSelected = True
+            aCell.IsSelected = False
+            aCell.IsSelected = False
+            Assert.Equal(normal, aCell.BgColor)
+
+            Dim nClicks As Integer = 0
+            AddHandler aCell.CtlAllNums1.AllNumClicked, Sub() nClicks += 1
+            Dim click As New MouseEventArgs(MouseButtons.Left, 1, 2, 2, 0)
+            Raise(aCell.CtlAllNums1.lbl1, "OnClick", click)
+            Raise(aCell.CtlAllNums1.lbl1, "OnMouseUp", click)
+            Assert.Equal(1, nClicks)
+
+            Dim oldCell As ctlCell = grid(0, 0)
+            grid.InitGrid(9, 9, 3, 3)
+            Assert.True(oldCell.IsDisposed)
+        End Using
+    End Sub
 End Class

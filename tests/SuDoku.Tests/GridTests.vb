@@ -48,6 +48,14 @@ Public Class GridTests
     End Sub
 
     <Fact>
+    Public Sub GenerateGridReportsSuccessOnlyForAFullGrid()
+        For iTry As Integer = 1 To 8
+            Dim aGrid As New clsGrid
+            If aGrid.GenerateGrid(16, 5, False) Then Assert.True(aGrid.VerifyGrid(True, False))
+        Next
+    End Sub
+
+    <Fact>
     Public Sub PuzzleIsSolvedBackToItsSolutionAndHintsAgree()
         Dim solution As clsGrid = GenerateSolution(9)
         Dim puzzle As clsGrid = MakePuzzle(solution)
@@ -68,6 +76,17 @@ Public Class GridTests
         Dim aHint As clsHint = hintGrid.CheckAllAreasHint()
         Assert.True(nSingles > 0 Or aHint IsNot Nothing)
         If aHint IsNot Nothing Then Assert.Equal(solution.Items(aHint.Row, aHint.Col).Num, aHint.Num)
+
+        ' The hint dialog: Where again after What and Why clears the old value and reason.
+        Dim frm As New frmHint
+        frm.IntiForm(hintGrid, solution)
+        For Each sButton As String In {"cmdWhere", "cmdWhat", "cmdWhy", "cmdWhere"}
+            GetType(frmHint).GetMethod(sButton & "_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) _
+                .Invoke(frm, New Object() {Nothing, EventArgs.Empty})
+        Next
+        Assert.Equal({"", ""}, {frm.txtWhat.Text, frm.txtWhy.Text})
+        Assert.False(frm.cmdWhy.Enabled)
+        frm.Dispose()
 
         Dim solved As clsGrid = CopyGrid(puzzle)
         solved.PerformGridCheck(False)

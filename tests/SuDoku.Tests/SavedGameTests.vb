@@ -33,6 +33,40 @@ Public Class SavedGameTests
     End Sub
 
     <Fact>
+    Public Sub LargerGridLoadedIntoAGeneratedGridIsSolved()
+        Dim solution As clsGrid = GridTests.GenerateSolution(6)
+        GridTests.MakePuzzle(solution).ToXML("SavedGames/six.sav", 0)
+        Dim aGrid As clsGrid = GridTests.GenerateSolution(4)
+        Dim nElapsed As Integer
+        aGrid.FromXML("SavedGames/six.sav", nElapsed)
+        aGrid.ResetHistory()
+        aGrid.PerformGridCheck(False)
+        Assert.True(aGrid.VerifyGrid(True, False))
+        Assert.Equal(solution.Items(5, 5).Num, aGrid.Items(5, 5).Num)
+    End Sub
+
+    <Fact>
+    Public Sub GameLoadedAfterAnotherPuzzleIsSolvedFromItsOwnCells()
+        LoadGameSettings(-1)
+        Dim solution As clsGrid = GridTests.GenerateSolution(6)
+        GridTests.MakePuzzle(solution).ToXML("SavedGames/six.sav", 0)
+        Dim frm As frmMain = NewMainForm()
+        Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        ' The solution of a 4 x 4 puzzle generated before.
+        GetType(frmMain).GetField("m_CompletedGrid", flags).SetValue(frm, GridTests.GenerateSolution(4))
+        GetType(frmMain).GetMethod("LoadGame", flags).Invoke(frm, New Object() {"SavedGames/six.sav"})
+
+        Dim completed As clsGrid = CType(GetType(frmMain).GetField("m_CompletedGrid", flags).GetValue(frm), clsGrid)
+        Assert.Equal(6, completed.Rows)
+        For r As Integer = 0 To 5
+            For c As Integer = 0 To 5
+                Assert.Equal(solution.Items(r, c).Num, completed.Items(r, c).Num)
+            Next
+        Next
+        frm.Dispose()
+    End Sub
+
+    <Fact>
     Public Sub GameSavedUnderANameIsListedAndLoaded()
         Dim frm As New frmSelectSaveGame
         frm.InitForm(True)

@@ -57,4 +57,23 @@ Public Class UpdateTests
         Assert.False(File.Exists("Updater.exe"))
         Assert.Equal({"Downloads/Updater.exe"}, Directory.GetFiles("Downloads"))
     End Sub
+
+    <Fact>
+    Public Sub UpdaterInstallsASubfolderWithItsBackups()
+        Directory.CreateDirectory("Downloads/Help")
+        Directory.CreateDirectory("Help")
+        File.WriteAllText("Help/Tips.txt", "old")
+        File.WriteAllText("Downloads/Help/Tips.txt", "new")
+        File.WriteAllText("Downloads/Help/More.txt", "more")
+
+        Dim frm As New Global.Updater.frmMain
+        GetType(Global.Updater.frmMain).GetMethod("CopyDir", BindingFlags.NonPublic Or BindingFlags.Instance) _
+            .Invoke(frm, New Object() {"Downloads/Help", "Help/", "http://updates.example/user/pkg.exe"})
+        frm.Dispose()
+
+        Assert.Equal("new", File.ReadAllText("Help/Tips.txt"))
+        Assert.Equal("more", File.ReadAllText("Help/More.txt"))
+        Assert.Equal("old", File.ReadAllText("Backups/pkg/Help/Tips.txt"))
+        Assert.Empty(Directory.GetFiles("Downloads/Help"))
+    End Sub
 End Class
