@@ -36,6 +36,16 @@ Public Class UpdateTests
         Next
     End Sub
 
+    ''' <summary>
+    ''' The Updater's install of one downloaded folder, for the package pkg.exe.
+    ''' </summary>
+    Private Shared Sub CopyDir(ByVal SourceDir As String, ByVal destDir As String)
+        Dim frm As New Global.Updater.frmMain
+        GetType(Global.Updater.frmMain).GetMethod("CopyDir", BindingFlags.NonPublic Or BindingFlags.Instance) _
+            .Invoke(frm, New Object() {SourceDir, destDir, "http://updates.example/user/pkg.exe"})
+        frm.Dispose()
+    End Sub
+
     <Fact>
     Public Sub UpdaterInstallsDownloadsWithBackupsAndLeavesItself()
         Directory.CreateDirectory("Downloads")
@@ -45,10 +55,7 @@ Public Class UpdateTests
         File.WriteAllText("Downloads/Updater.exe", "updater")
         File.WriteAllText("Downloads/pkg.exe", "package")
 
-        Dim frm As New Global.Updater.frmMain
-        GetType(Global.Updater.frmMain).GetMethod("CopyDir", BindingFlags.NonPublic Or BindingFlags.Instance) _
-            .Invoke(frm, New Object() {"Downloads", "", "http://updates.example/user/pkg.exe"})
-        frm.Dispose()
+        CopyDir("Downloads", "")
 
         Assert.Equal("new", File.ReadAllText("SuDoku.exe.config"))
         Assert.Equal("old", File.ReadAllText("Backups/pkg/SuDoku.exe.config"))
@@ -66,10 +73,7 @@ Public Class UpdateTests
         File.WriteAllText("Downloads/Help/Tips.txt", "new")
         File.WriteAllText("Downloads/Help/More.txt", "more")
 
-        Dim frm As New Global.Updater.frmMain
-        GetType(Global.Updater.frmMain).GetMethod("CopyDir", BindingFlags.NonPublic Or BindingFlags.Instance) _
-            .Invoke(frm, New Object() {"Downloads/Help", "Help/", "http://updates.example/user/pkg.exe"})
-        frm.Dispose()
+        CopyDir("Downloads/Help", "Help/")
 
         Assert.Equal("new", File.ReadAllText("Help/Tips.txt"))
         Assert.Equal("more", File.ReadAllText("Help/More.txt"))
