@@ -54,24 +54,22 @@ Public Class frmMain
     <STAThread()> _
     Public Shared Sub Main()
         ' Create the form.
-        Dim m_Form As frmMain = Nothing
+        Dim frm As frmMain = Nothing
 
         Try
 
-            m_Form = New frmMain
+            frm = New frmMain
 
-            Dim sCommand, sFile, sDirectory As String
+            Dim sCommand, sFile As String
             Dim sArray As String()
 
             ' Retrieve the command line arguments.
             sCommand = Command()
             Debug.WriteLine("Command Line " + sCommand)
             If sCommand.Length > 0 Then
-                sDirectory = Command()
-                Dim x() As Char = {" "c}
-                sArray = sDirectory.Split(x)
+                sArray = sCommand.Split(" "c)
             Else
-                sArray = New String(-1) {}
+                sArray = New String() {}
 
             End If
             If sArray.Length = 0 Then
@@ -82,9 +80,9 @@ Public Class frmMain
 
 
             ' Show the form.
-            m_Form.Show()
-            m_Form.lblStatus.Text = "Downloading file " + sFile
-            m_Form.lblStatus.Refresh()
+            frm.Show()
+            frm.lblStatus.Text = "Downloading file " + sFile
+            frm.lblStatus.Refresh()
 
             ' Force the form to be repainted.
             Application.DoEvents()
@@ -95,7 +93,7 @@ Public Class frmMain
             End If
 
             Dim total_bytes_read As Integer
-            Dim byte_size As Integer = 1 * &H400
+            Dim byte_size As Integer = 1024
 
             'send a GET request to the specified file
             Dim req As WebRequest = WebRequest.Create(sFile)
@@ -120,20 +118,20 @@ Public Class frmMain
             'create buffer
             Dim data As Byte() = New Byte(buffer_size - 1) {}
 
-            m_Form.ProgressBar1.Minimum = 0
-            m_Form.ProgressBar1.Maximum = total_bytes_to_read \ byte_size
-            m_Form.ProgressBar1.Step = 1
+            frm.ProgressBar1.Minimum = 0
+            frm.ProgressBar1.Maximum = total_bytes_to_read \ byte_size
+            frm.ProgressBar1.Step = 1
 
             ' read first loop; with no length sent (-1) read until the stream ends
-            Do While (total_bytes_read < total_bytes_to_read Or total_bytes_to_read < 0) And m_Form.m_Canceled = False
+            Do While (total_bytes_read < total_bytes_to_read Or total_bytes_to_read < 0) And frm.m_Canceled = False
                 bytes_read = bin_reader.Read(data, 0, buffer_size)
                 If bytes_read = 0 Then Exit Do
                 total_bytes_read += bytes_read
                 bin_writer.Write(data, 0, bytes_read)
-                m_Form.ProgressBar1.PerformStep()
+                frm.ProgressBar1.PerformStep()
 
-                m_Form.lblProgress.Text = "Downloaded " + CStr(total_bytes_read \ &H400) + "k of " + CStr(total_bytes_to_read \ &H400) + "k"
-                m_Form.lblProgress.Refresh()
+                frm.lblProgress.Text = "Downloaded " + CStr(total_bytes_read \ 1024) + "k of " + CStr(total_bytes_to_read \ 1024) + "k"
+                frm.lblProgress.Refresh()
 
                 ' Force the form to be repainted.
                 Application.DoEvents()
@@ -146,7 +144,7 @@ Public Class frmMain
             filestr.Close()
 
 
-            If (m_Form.m_Canceled = True) Then
+            If (frm.m_Canceled = True) Then
                 MsgBox("Transfer Cancelled")
             ElseIf total_bytes_read < total_bytes_to_read Then
                 MsgBox("Transfer Incomplete - the connection closed after " + CStr(total_bytes_read) + " of " + CStr(total_bytes_to_read) + " bytes")
@@ -166,11 +164,11 @@ Public Class frmMain
                 Directory.CreateDirectory("Backups")
 
                 sDirectories = Directory.GetDirectories("Downloads")
-                m_Form.CopyDir("Downloads", "", sFile)
+                frm.CopyDir("Downloads", "", sFile)
                 For Each sDir In sDirectories
                     sTargetDir = sDir.Substring(10)
                     Debug.WriteLine("Copy Directory " + sDir + " To " + sTargetDir + "/")
-                    m_Form.CopyDir(sDir, sTargetDir + "/", sFile)
+                    frm.CopyDir(sDir, sTargetDir + "/", sFile)
                 Next
 
             End If
@@ -181,8 +179,8 @@ Public Class frmMain
             Dim psi As New ProcessStartInfo("SuDoku.exe")
             psi.CreateNoWindow = False
             psi.WindowStyle = ProcessWindowStyle.Normal
-            Dim pr = System.Diagnostics.Process.Start(psi)
-            m_Form.Close()
+            Process.Start(psi)
+            frm.Close()
         End Try
     End Sub
 
