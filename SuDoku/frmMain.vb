@@ -1164,7 +1164,7 @@ Public Class frmMain
     txtSize.Text = CStr(g_Settings.GridSize)
   End Sub
 
-  Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+  Private Sub frmMain_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
     If Not DoProductKey() Then
       Me.Close()
       Return
@@ -1385,11 +1385,11 @@ Public Class frmMain
         UpdateScreenStats(txtSize.Text, txtDifficulity.Text)
     End Sub
 
-    Private Sub CtlGrid1_ShiftIsDown() Handles CtlGrid1.CtrlIsDown
+    Private Sub CtlGrid1_CtrlIsDown() Handles CtlGrid1.CtrlIsDown
         sbPanInfo.Text = "Type a number to set or remove (toggle) as a possibility "
     End Sub
 
-    Private Sub CtlGrid1_ShiftIsUp() Handles CtlGrid1.CtrlIsUp
+    Private Sub CtlGrid1_CtrlIsUp() Handles CtlGrid1.CtrlIsUp
         sbPanInfo.Text = "Hold down the 'Ctrl' key and press a numer to set or remove possibilities "
     End Sub
 End Class
