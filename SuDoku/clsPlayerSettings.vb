@@ -133,7 +133,6 @@ Public Class clsGameSettings
                 aXMLSymbols = doc.CreateElement("Symbols")
                 aXMLSettings.AppendChild(aXMLSymbols)
             End If
-            Dim colorString As String
 
             Dim aXMLAttribute As XmlAttribute
             ' Reusing an existing attribute makes repeated saves overwrite the value in place

@@ -154,7 +154,7 @@ Public Class clsPlayers
                 End If
                 If nEl.HasAttribute("PlayerName") Then
                     p.PlayerName = nEl.Attributes("PlayerName").Value
-                Else : p.PlayerName = CStr(1)
+                Else : p.PlayerName = "1"
                 End If
                 ' Each player starts with an empty saved-game array, replaced only when a
                 ' SavedGames element exists.

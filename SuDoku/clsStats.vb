@@ -177,7 +177,6 @@ Public Class clsStats
     ''' </summary>
     Public Function ToXML() As String
         Try
-            Dim sRetVal As String
             Dim Doc As XmlDocument
             Dim Element As XmlElement
             Dim BaseElement As XmlElement
@@ -209,8 +208,7 @@ Public Class clsStats
             Next
 
             Doc.AppendChild(BaseElement)
-            sRetVal = BaseElement.InnerXml
-            Return sRetVal
+            Return BaseElement.InnerXml
         Catch ex As Exception
             Debug.WriteLine("Error in clsStats.ToXML " & ex.ToString)
             Return ""

@@ -368,7 +368,7 @@ Public Class ctlCell
         ' The cell's own Number is not changed here; only the symbol index carried by
         ' CellItemChanged reports the choice.
         If (f.bSaved) Then
-            RaiseEvent CellItemChanged(Row, Col, GetSymbolIndex(CStr(f.cboNums.Text)))
+            RaiseEvent CellItemChanged(Row, Col, GetSymbolIndex(f.cboNums.Text))
         End If
 
         f.Dispose()

@@ -787,8 +787,8 @@ Public Class ctlGrid
     ''' rectangle is (6, 3, 3, 3).
     ''' </summary>
     Private Function GetLocalAreaByCell(ByVal Row As Integer, ByVal Col As Integer) As Rectangle
-        Dim nRow As Integer = CInt((Row \ RowGroup) * RowGroup)
-        Dim nCol As Integer = CInt((Col \ ColGroup) * ColGroup)
+        Dim nRow As Integer = (Row \ RowGroup) * RowGroup
+        Dim nCol As Integer = (Col \ ColGroup) * ColGroup
         Return New Rectangle(nCol, nRow, ColGroup, RowGroup)
     End Function
 
@@ -918,7 +918,7 @@ Public Class ctlGrid
         For Each aChild In Controls
             ' The transform is reset for each child so the offsets do not add up.
             g.ResetTransform()
-            g.TranslateTransform(CType((fOffset.X + aChild.Location.X), Single), CType((fOffset.Y + aChild.Location.Y), Single))
+            g.TranslateTransform(fOffset.X + aChild.Location.X, fOffset.Y + aChild.Location.Y)
             InvokePaint(aChild, arguments)
             Dim aChildInChild As Control
             For Each aChildInChild In aChild.Controls

@@ -144,7 +144,7 @@ Partial Public Class frmGameConfig
 
         ' Any stored value other than FitToPage or Manual selects As Is. Setting Checked
         ' raises CheckedChanged, which updates whether txtScale is enabled.
-        Select Case CType(g_Settings.PrintScaleOption, Enum_PrintScale)
+        Select Case g_Settings.PrintScaleOption
             Case Enum_PrintScale.FitToPage : rbFit.Checked = True
             Case Enum_PrintScale.Manual : rbScale.Checked = True
             Case Else : rbStandard.Checked = True

@@ -412,7 +412,7 @@ Public Class frmMain
                 CtlGrid1.CellNumType(row, col) = aGrid.Items(row, col).NumType
                 If Not IsNothing(aGrid.Items(row, col).CellProps) Then
                     CtlGrid1.Item(row, col).CellProps.Comment = aGrid.Items(row, col).CellProps.Comment
-                    lpos = CType(UBound(aGrid.Items(row, col).CellProps.MyPossibilities), Integer)
+                    lpos = UBound(aGrid.Items(row, col).CellProps.MyPossibilities)
                     CtlGrid1.Item(row, col).CellProps.MyPossibilities = New Integer(lpos) {}
                     lpos = 0
                     For Each p In aGrid.Items(row, col).CellProps.MyPossibilities
@@ -441,7 +441,7 @@ Public Class frmMain
                 aGrid.Items(row, col).bError = CtlGrid1.CellError(row, col)
                 If Not IsNothing(CtlGrid1.Item(row, col).CellProps) Then
                     aGrid.Items(row, col).CellProps.Comment = CtlGrid1.Item(row, col).CellProps.Comment
-                    lpos = CType(UBound(CtlGrid1.Item(row, col).CellProps.MyPossibilities), Integer)
+                    lpos = UBound(CtlGrid1.Item(row, col).CellProps.MyPossibilities)
                     aGrid.Items(row, col).CellProps.MyPossibilities = New Integer(lpos) {}
                     lpos = 0
                     For Each p In CtlGrid1.Item(row, col).CellProps.MyPossibilities
@@ -832,7 +832,7 @@ Public Class frmMain
         Case Enum_PrintScale.Standard
           ScalePct = 1
         Case Enum_PrintScale.Manual
-          ScalePct = CSng(ScalePct / 100)
+          ScalePct = ScalePct / 100
         Case Enum_PrintScale.FitToPage
           ScalePct = CSng(PrintSize / aBitmap.Width)
       End Select
