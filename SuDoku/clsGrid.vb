@@ -61,8 +61,9 @@ Public Class clsGrid
     ''' </summary>
     Private Const m_MaxRetryDiff As Integer = 10
     ''' <summary>
-    ''' These two flags gate the debug-output lines in RemoveNumFromRow and RemoveNumFromCol.
-    ''' Because they are constants set to False, those lines never run.
+    ''' These two flags gate the debug-output lines that report assigned cells (m_ShowMoves) and
+    ''' removed candidates (m_ShowRemoves). Because they are constants set to False, those lines
+    ''' never run.
     ''' </summary>
     Private Const m_ShowMoves As Boolean = False
     Private Const m_ShowRemoves As Boolean = False
@@ -418,7 +419,7 @@ Public Class clsGrid
         Index = IsNumPossible(Possible, Row, Col)
         If Index > -1 Then
             ' then remove it
-            If False Then
+            If m_ShowRemoves Then
                 System.Diagnostics.Debug.WriteLine("RemovingThePossible " & Possible & " from " & _
                     Row + 1 & "," & Col + 1)
             End If
@@ -431,7 +432,7 @@ Public Class clsGrid
                 ' possible
                 If UBound(Items(Row, Col).Possibilities) = 0 Then
                     SetItemFromGenerate(Row, Col, Items(Row, Col).Possibilities(0))
-                    If False Then
+                    If m_ShowMoves Then
                         System.Diagnostics.Debug.WriteLine("RemoveThePossible - Assigning a " & _
                             Items(Row, Col).Num & " to (" & Row + 1 & "," & _
                             Col + 1 & ")")
@@ -828,7 +829,7 @@ Public Class clsGrid
             ' then this cell can only have one value in it so
             ' so set it to that value
             SetItemFromGenerate(Row, Col, Items(Row, Col).Possibilities(0))
-            If False Then
+            If m_ShowMoves Then
                 System.Diagnostics.Debug.WriteLine("SetPossibilities - Assigning a " & _
                         Items(Row, Col).Num & " to (" & Row + 1 & "," & Col + 1 & ")")
             End If
@@ -920,7 +921,7 @@ Public Class clsGrid
                 ' theRowB,theColB is the only place for it
                 ' so assign it
                 SetItemFromGenerate(theRowB, theColB, i + 1)
-                If False Then
+                If m_ShowMoves Then
                     System.Diagnostics.Debug.WriteLine("CheckOneArea - Assigning a " & _
                             Items(theRowB, theColB).Num & " to (" & theRowB + 1 & "," & theColB + 1 & ")")
                 End If
@@ -1046,7 +1047,7 @@ Public Class clsGrid
                 If Not Items(row, col).Assigned Then
                     If UBound(Items(row, col).Possibilities) = 0 Then
                         SetItemFromGenerate(row, col, Items(row, col).Possibilities(0))
-                        If False Then
+                        If m_ShowMoves Then
                             System.Diagnostics.Debug.WriteLine("CheckForSingles - Assigning a " & _
                                 Items(row, col).Num & " to (" & row + 1 & "," & col + 1 & ")")
                         End If
@@ -1121,7 +1122,7 @@ Public Class clsGrid
             End If
         Next
         If valPos > -1 Then
-            If False Then
+            If m_ShowRemoves Then
                 System.Diagnostics.Debug.WriteLine("RemovePossibles " & Value & " from " & _
                     row + 1 & "," & Col + 1)
             End If
@@ -1209,7 +1210,7 @@ Public Class clsGrid
                         Items(i, c).Possibilities.Length = 1 Then
                     ' found one
                     SetItemFromGenerate(i, c, Items(i, c).Possibilities(0))
-                    If False Then
+                    If m_ShowMoves Then
                         System.Diagnostics.Debug.WriteLine("CheckForSinglePossibles- Assigning a " & _
                                 Items(i, c).Num & " to (" & i + 1 & "," & c + 1 & ")")
 

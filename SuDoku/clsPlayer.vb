@@ -80,7 +80,7 @@ Public Class clsPlayer
     Public Function GetNextSaveFileName() As String
         Dim Res As String
 
-        Res = "SavedGames/" & m_Name & "." & m_PlayerID & "." & m_NextSaveNumber & ".sav"
+        Res = SavedGameDir & "/" & m_Name & "." & m_PlayerID & "." & m_NextSaveNumber & ".sav"
         m_NextSaveNumber += 1
 
         Return Res

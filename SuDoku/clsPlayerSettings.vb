@@ -24,7 +24,7 @@ Public Class clsGameSettings
     ''' <summary>
     ''' Twenty-six symbol strings at indices 0 to 25, saved as attributes Sym0 to Sym25.
     ''' </summary>
-    Private m_Symbols(25) As String
+    Private m_Symbols(g_MaxGridSize) As String
 
     ''' <summary>
     ''' Because this is the default property, an instance can be indexed directly by a colour type
@@ -44,7 +44,7 @@ Public Class clsGameSettings
     Public Property Symbols(ByVal index As Integer) As String
         Get
             ' Any index above 25 reads as an empty string and never touches the array.
-            If index > 25 Then
+            If index > g_MaxGridSize Then
                 Return ""
             Else
                 Return m_Symbols(index)
@@ -53,7 +53,7 @@ Public Class clsGameSettings
 
         Set(ByVal Value As String)
             ' Writes with an index above 25 are dropped silently.
-            If index > 25 Then
+            If index > g_MaxGridSize Then
             Else
                 m_Symbols(index) = Value
             End If
@@ -70,7 +70,7 @@ Public Class clsGameSettings
         Try
             Dim strFile As String
             ' The file always sits in the program's startup folder.
-            strFile = Application.StartupPath & "/Config.Xml"
+            strFile = Application.StartupPath & "/" & SettingsFile
 
             Dim doc As New XmlDocument
             ' With no resolver, loading will not fetch external DTDs or entities that the file
@@ -175,7 +175,7 @@ Public Class clsGameSettings
 
             Next
 
-            For i As Integer = 0 To 25
+            For i As Integer = 0 To g_MaxGridSize
                 If aXMLSymbols.HasAttribute("Sym" & i) Then aXMLAttribute = aXMLSymbols.Attributes("Sym" & i) Else aXMLAttribute = doc.CreateAttribute("Sym" & i) : aXMLSymbols.Attributes.Append(aXMLAttribute)
                 aXMLAttribute.Value = m_Symbols(i)
 
@@ -209,7 +209,7 @@ Public Class clsGameSettings
         m_Colors = New Drawing.Color() {Drawing.Color.White, Drawing.Color.Cyan, Drawing.Color.DarkRed, _
             Drawing.Color.LightGray, Drawing.Color.Beige, Drawing.Color.Aquamarine, Drawing.Color.Black, _
             Drawing.Color.SlateBlue, Drawing.Color.Red, Drawing.Color.Gray, Drawing.Color.DarkGray, Drawing.Color.Black}
-        For i As Integer = 0 To 25
+        For i As Integer = 0 To g_MaxGridSize
             If i < 10 Then m_Symbols(i) = CStr(i) Else m_Symbols(i) = GetLetterStr(i - 9)
         Next
 
@@ -247,7 +247,7 @@ Public Class clsGameSettings
             For i As Integer = 0 To 11
                 m_Colors(i) = Drawing.Color.FromArgb(GetAttribute(aXMLColors, "Color" & i, m_Colors(i).ToArgb))
             Next
-            For i As Integer = 0 To 25
+            For i As Integer = 0 To g_MaxGridSize
                 m_Symbols(i) = GetAttribute(aXMLSymbols, "Sym" & i, m_Symbols(i))
             Next
         Catch ex As Exception

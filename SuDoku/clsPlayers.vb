@@ -99,7 +99,7 @@ Public Class clsPlayers
             Dim doc As New Xml.XmlDocument
             ' With no resolver, loading does not fetch external resources referenced by the file.
             doc.XmlResolver = Nothing
-            Dim sFileName As String = Application.StartupPath & "/Players.Xml"
+            Dim sFileName As String = Application.StartupPath & "/" & PlayerFile
             If Not IO.File.Exists(sFileName) Then
                 Debug.WriteLine("No Player File " & sFileName)
                 Return m_Players
@@ -220,7 +220,7 @@ Public Class clsPlayers
     Public Sub SavePlayers()
         Try
             Dim doc As New Xml.XmlDocument
-            Dim sFileName As String = Application.StartupPath & "/Players.Xml"
+            Dim sFileName As String = Application.StartupPath & "/" & PlayerFile
             Dim node, nGames, ng As Xml.XmlElement
             Dim atr As Xml.XmlAttribute
             Dim main As Xml.XmlElement

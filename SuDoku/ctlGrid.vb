@@ -570,8 +570,8 @@ Public Class ctlGrid
             Dim nKeyVal As Integer = e.KeyCode
             If nKeyVal = System.Windows.Forms.Keys.Z Then
                 ProcessUndo()
-            ElseIf nKeyVal >= 96 AndAlso nKeyVal <= 105 Then
-                nNum = nKeyVal - 96
+            ElseIf nKeyVal >= Keys.NumPad0 AndAlso nKeyVal <= Keys.NumPad9 Then
+                nNum = nKeyVal - Keys.NumPad0
                 If IsValidSymbol(nNum) Then
                     If CellNumType(row, col) = ctlCell.Enum_NumType.User Then
                         m_Cells(row, col).TogglePossible(GetSymbolIndex(nNum))
@@ -582,8 +582,8 @@ Public Class ctlGrid
                 Else
                     ErrorSound()
                 End If
-            ElseIf nKeyVal >= 48 AndAlso nKeyVal <= 57 Then
-                nNum = nKeyVal - 48
+            ElseIf nKeyVal >= Keys.D0 AndAlso nKeyVal <= Keys.D9 Then
+                nNum = nKeyVal - Keys.D0
                 If IsValidSymbol(nNum) Then
                     If CellNumType(row, col) = ctlCell.Enum_NumType.User And GetSymbolIndex(nNum) > 0 Then
                         m_Cells(row, col).TogglePossible(GetSymbolIndex(nNum))
@@ -657,8 +657,8 @@ Public Class ctlGrid
                 Else
                     ErrorSound()
                 End If
-            Case 96 To 105  'number pad
-                nNum = e.KeyValue - 96
+            Case Keys.NumPad0 To Keys.NumPad9  'number pad
+                nNum = e.KeyValue - Keys.NumPad0
                 Debug.WriteLine("Num Pad .. Ctrl = " & m_CtrlDown)
                 Debug.WriteLine("E info " & e.Modifiers & "-" & e.KeyData)
 
@@ -679,8 +679,8 @@ Public Class ctlGrid
                 Else
                     ErrorSound()
                 End If
-            Case 48 To 57
-                nNum = e.KeyValue - 48
+            Case Keys.D0 To Keys.D9
+                nNum = e.KeyValue - Keys.D0
 
                 If IsValidSymbol(nNum) Then
                     If CellNumType(row, col) = ctlCell.Enum_NumType.User Then
@@ -697,7 +697,7 @@ Public Class ctlGrid
                     ErrorSound()
                 End If
 
-            Case 65 To 90
+            Case Keys.A To Keys.Z
                 ' Letters use the KeysConverter name of the key rather than a computed character.
                 If IsValidSymbol(keyname) Then
                     If CellNumType(row, col) = ctlCell.Enum_NumType.User Then

@@ -6,7 +6,7 @@ Partial Public Class frmGameConfig
     ''' numbered symbols. LoadSymbols fills it, and both LoadConfigInfo and ResetToDefault index it,
     ''' so it must be filled before either of them runs.
     ''' </summary>
-    Private m_txtsyms(25) As TextBox
+    Private m_txtsyms(g_MaxGridSize) As TextBox
 
 
     Public Property PlayerId() As Integer
@@ -85,7 +85,7 @@ Partial Public Class frmGameConfig
         tb.Height = 20
         tbSymbols.Controls.Add(tb)
         m_txtsyms(0) = tb
-        For I = 1 To 25
+        For I = 1 To g_MaxGridSize
             Lbl = New Label
             Lbl.Name = "lvlSym" & I
             Lbl.Text = "Symbol " & I            ' label
@@ -168,7 +168,7 @@ Partial Public Class frmGameConfig
         With CmdBigGrid : .BackColor = g_Settings(Enum_ColorTypes.BigGridLine) : End With
         With cmdSmallGrid : .BackColor = g_Settings(Enum_ColorTypes.SmallGridLine) : End With
 
-        For i = 0 To 25
+        For i = 0 To g_MaxGridSize
             m_txtsyms(i).Text = g_Settings.Symbols(i)
         Next
     End Sub
@@ -206,7 +206,7 @@ Partial Public Class frmGameConfig
 
 
             Case 2  ' Symbols
-                For i = 0 To 25
+                For i = 0 To g_MaxGridSize
                     ' Indices 0 to 9 get the digits, so the Blank box gets "0". From index 10,
                     ' GetLetterStr receives i - 9: index 10 passes 1 and index 25 passes 16.
                     If i < 10 Then
@@ -256,7 +256,7 @@ Partial Public Class frmGameConfig
         g_Settings(Enum_ColorTypes.BigGridLine) = CmdBigGrid.BackColor
         g_Settings(Enum_ColorTypes.SmallGridLine) = cmdSmallGrid.BackColor
 
-        For i = 0 To 25
+        For i = 0 To g_MaxGridSize
             g_Settings.Symbols(i) = m_txtsyms(i).Text
         Next
         SaveGameSettings(m_playerID)

@@ -4,7 +4,7 @@ Public Class frmSelectSaveGame
     ''' Relative path, so it resolves against the process's current directory; both FileName and
     ''' InitForm build on it.
     ''' </summary>
-    Private Const sDir As String = "SavedGames/Manual"
+    Private Const sDir As String = SavedGameDir & "/Manual"
     ''' <summary>
     ''' Set True only once the Save or Load check passes and cleared by Cancel, so the caller reads
     ''' OK after the dialog closes to decide whether to act.
